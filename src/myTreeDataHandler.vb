@@ -35,6 +35,23 @@ Partial Public Class myTreeDataHandler
         ''' </summary>
         Dim Nodes() As TreeNodeData
 
+        ''' <summary>
+        ''' Takes every field that ToTreeNode reads back, with the child nodes in order.
+        ''' </summary>
+        Sub New(ByVal node As TreeNode)
+            Text = node.Text
+            ImageIndex = node.ImageIndex
+            SelectedImageIndex = node.SelectedImageIndex
+            Checked = node.Checked
+            Expanded = node.IsExpanded
+            Tag = node.Tag
+            NodeFontBold = Not node.NodeFont Is Nothing AndAlso node.NodeFont.Bold
+            ReDim Nodes(node.Nodes.Count - 1)
+            For i As Integer = 0 To node.Nodes.Count - 1
+                Nodes(i) = New TreeNodeData(node.Nodes(i))
+            Next
+        End Sub
+
         Function ToTreeNode() As TreeNode
             Dim node As TreeNode
             Dim tempTreeView As New TreeView
@@ -79,6 +96,13 @@ Partial Public Class myTreeDataHandler
     <Serializable()>  _
     Partial Public Structure TreeViewData
         Dim Nodes() As TreeNodeData
+
+        Sub New(ByVal treeview As TreeView)
+            ReDim Nodes(treeview.Nodes.Count - 1)
+            For i As Integer = 0 To treeview.Nodes.Count - 1
+                Nodes(i) = New TreeNodeData(treeview.Nodes(i))
+            Next
+        End Sub
 
         Sub PopulateTree(ByVal treeview As TreeView)
             ' With no nodes, the tree is left untouched.

@@ -75,7 +75,7 @@ Partial Public Class Form1
 
 		If StartHere.OPTIONS_DATA.FirstTimeRun Then
 			' A command line file assigned just below overrides the sample file.
-			StartHere.OPTIONS_DATA.CurrentFile = Application.StartupPath & "\SampleFile.tvo"
+			StartHere.OPTIONS_DATA.CurrentFile = IO.Path.Combine(Application.StartupPath, "SampleFile.tvo")
 		End If
 
 		' see if our file to open was defined yet via command line, if so, overwrite optionsdata
@@ -125,7 +125,13 @@ Partial Public Class Form1
 		End With
 	End Sub
 
+	Private myIsExiting As Boolean = False
+
 	Private Sub myExitApp()
+		' Application.Exit raises Closing on the form again, which comes back here: only the
+		' first call asks, saves and exits.
+		If myIsExiting Then Exit Sub
+		myIsExiting = True
 		' Hidden first so the tray icon does not stay behind after the process ends.
 		NotifyIcon.Visible = False
 		' The save prompt comes before the options are written and the application exits.
@@ -551,7 +557,7 @@ Partial Public Class Form1
 
 	Private Sub mnuHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelp.Click
 		' The help file is expected in the application's startup folder.
-		GlobalFunctions.myLaunchFile(Application.StartupPath & "\treeviewoutliner.chm")
+		GlobalFunctions.myLaunchFile(IO.Path.Combine(Application.StartupPath, "treeviewoutliner.chm"))
 	End Sub
 
 
@@ -640,6 +646,70 @@ Partial Public Class Form1
 	Private Tree_PT As Bitmap = GlobalFunctions.GetEmbeddedBitmap("TreeViewOutliner.tree_PT.png")
 	Private Tree_PM As Bitmap = GlobalFunctions.GetEmbeddedBitmap("TreeViewOutliner.tree_PM.png")
 	Private Tree_PB As Bitmap = GlobalFunctions.GetEmbeddedBitmap("TreeViewOutliner.tree_PB.png")
+
+	''' <summary>
+	''' Draws the rows of PrintArray from PrintNodeCounter on, inside the page's margins: one column
+	''' per ancestor, the row's own connector, its check box, its icon and its text.
+	''' </summary>
+	Private Sub ctl_PrintDocument_PrintPage(ByVal sender As Object, ByVal e As PrintPageEventArgs)
+		Dim myRowHeight As Integer = treeMainTree.ItemHeight
+		LastPrintLocation = e.MarginBounds.Location
+
+		' The title is the file's name as the window title shows it, on the first page only.
+		If Not TitleWasPrinted Then
+			Dim myTitleFont As New Font(treeMainTree.Font.FontFamily, 12, FontStyle.Bold)
+			e.Graphics.DrawString(Me.Text.Replace(" - " & StartHere.PROGRAM_NAME, ""), myTitleFont, Brushes.Black, LastPrintLocation)
+			LastPrintLocation.Y += myTitleFont.Height * 2
+			TitleWasPrinted = True
+		End If
+
+		Do While PrintNodeCounter < PrintArray.Count
+			' A row that does not fit starts the next page.
+			If LastPrintLocation.Y + myRowHeight > e.MarginBounds.Bottom Then
+				e.HasMorePages = True
+				Exit Sub
+			End If
+
+			Dim myRow As SomeNodeData = CType(PrintArray(PrintNodeCounter), SomeNodeData)
+			Dim myX As Integer = LastPrintLocation.X
+			Dim myParents As String = myRow.NodeParentPrints & ""
+			' The ancestors are held nearest first, so the columns are read from the end.
+			For i As Integer = myParents.Length - 1 To 0 Step -1
+				If myParents.Chars(i) = "1"c Then e.Graphics.DrawImage(Tree_plain_lineonly, myX, LastPrintLocation.Y, 16, 16)
+				myX += 16
+			Next
+
+			Dim myConnector As Bitmap = Tree_XB
+			Select Case myRow.NodeSelfPrint
+				Case "XT" : myConnector = Tree_XT
+				Case "XM" : myConnector = Tree_XM
+				Case "MT" : myConnector = Tree_MT
+				Case "MM" : myConnector = Tree_MM
+				Case "MB" : myConnector = Tree_MB
+				Case "PT" : myConnector = Tree_PT
+				Case "PM" : myConnector = Tree_PM
+				Case "PB" : myConnector = Tree_PB
+			End Select
+			e.Graphics.DrawImage(myConnector, myX, LastPrintLocation.Y, 16, 16)
+			If myRow.NodeChecked Then
+				e.Graphics.DrawImage(CheckboxChecked, myX + 16, LastPrintLocation.Y, 16, 16)
+			Else
+				e.Graphics.DrawImage(CheckboxUnchecked, myX + 16, LastPrintLocation.Y, 16, 16)
+			End If
+			e.Graphics.DrawImage(IconList.Images(myRow.NodeIndex), myX + 32, LastPrintLocation.Y, 16, 16)
+
+			Dim myFont As Font = myRow.NodeFont
+			If myFont Is Nothing Then myFont = treeMainTree.Font
+			e.Graphics.DrawString(myRow.NodeName, myFont, Brushes.Black, myX + 50, LastPrintLocation.Y)
+
+			LastPrintLocation.Y += myRowHeight
+			PrintNodeCounter += 1
+		Loop
+
+		' The next print starts again with the title.
+		e.HasMorePages = False
+		TitleWasPrinted = False
+	End Sub
 
 #End Region
 

@@ -4,7 +4,7 @@ Module StartHere
     ''' The settings file and the icons folder live beside the executable.
     ''' </summary>
     Public OPTIONS_FILE_PATH As String = Application.StartupPath & "\tvo.settings"
-    Public ICON_FOLDER_PATH As String = Application.StartupPath & "\icons"
+    Public ICON_FOLDER_PATH As String = IO.Path.Combine(Application.StartupPath, "icons")
     Public ICON_DEFAULT_NAME As String = "@Default.png"
     Public PROGRAM_NAME As String = "Tree View Outliner"
     Public CURRENT_VERSION As String = "1.0"

@@ -65,9 +65,9 @@ Module TVO_Functions
             'Lets test the code below for having a default error if no images are in the folders.
             Dim FileInfo As System.IO.FileInfo
             Dim DefaultIcon As System.Drawing.Bitmap = GetEmbeddedBitmap("TreeViewOutliner.DefaultNodeImage.png")
-            FileInfo = New System.IO.FileInfo(ICON_FOLDER_PATH & "\" & ICON_DEFAULT_NAME)
+            FileInfo = New System.IO.FileInfo(Path.Combine(ICON_FOLDER_PATH, ICON_DEFAULT_NAME))
             If FileInfo.Exists = False Then
-                DefaultIcon.Save(ICON_FOLDER_PATH & "\" & ICON_DEFAULT_NAME)
+                DefaultIcon.Save(Path.Combine(ICON_FOLDER_PATH, ICON_DEFAULT_NAME))
             End If
             myMainForm.IconList.Images.Add(GetEmbeddedBitmap("TreeViewOutliner.DefaultNodeImage.png"))
             ReDim Preserve IMAGE_NAME_TRACKER(0)
@@ -295,11 +295,11 @@ Module TVO_Functions
         If inNode.Parent Is Nothing Then
             ' Removing and reinserting at the stored index keeps the node in the same place while
             ' the tree lays it out again with the new font.
-            objTreeview.Nodes.Remove(inNode)
+            inNode.Remove()
             objTreeview.Nodes.Insert(intIndex, inNode)
         Else
             objParentNode = inNode.Parent
-            objTreeview.Nodes.Remove(inNode)
+            inNode.Remove()
             objParentNode.Nodes.Insert(intIndex, inNode)
         End If
 
@@ -506,7 +506,7 @@ Module TVO_Functions
                 ' The previous sibling becomes the new parent, and the node is appended as its
                 ' last child. The Right button is disabled when there is no previous sibling.
                 tmpPrevNode = inNode.PrevNode
-                inTree.Nodes.Remove(inNode)
+                inNode.Remove()
                 tmpPrevNode.Nodes.Add(inNode)
                 ' Select the node to move.
                 inTree.SelectedNode = inNode
@@ -521,11 +521,11 @@ Module TVO_Functions
                     ' Check whether the grandparent collection contains the selected node,
                     ' and remove it if it does.
                     If inNode.Parent.Parent Is Nothing Then
-                        inTree.Nodes.Remove(inNode)
+                        inNode.Remove()
                         inTree.Nodes.Insert(intParentIndex + 1, inNode)
                     Else
                         objParentNode = inTree.SelectedNode.Parent.Parent
-                        inTree.Nodes.Remove(inNode)
+                        inNode.Remove()
                         objParentNode.Nodes.Insert(intParentIndex + 1, inNode)
                     End If
 
@@ -542,11 +542,11 @@ Module TVO_Functions
                 ' Check whether the parent collection contains the selected node,
                 ' and remove it if it does.
                 If inNode.Parent Is Nothing Then
-                    inTree.Nodes.Remove(inNode)
+                    inNode.Remove()
                     inTree.Nodes.Insert(intIndex, inNode)
                 Else
                     objParentNode = inNode.Parent
-                    inTree.Nodes.Remove(inNode)
+                    inNode.Remove()
                     objParentNode.Nodes.Insert(intIndex, inNode)
                 End If
 
@@ -563,11 +563,11 @@ Module TVO_Functions
                 ' Check whether the parent collection contains the selected node,
                 ' and remove it if it does.
                 If inNode.Parent Is Nothing Then
-                    inTree.Nodes.Remove(inNode)
+                    inNode.Remove()
                     inTree.Nodes.Insert(intIndex, inNode)
                 Else
                     objParentNode = inNode.Parent
-                    inTree.Nodes.Remove(inNode)
+                    inNode.Remove()
                     objParentNode.Nodes.Insert(intIndex, inNode)
                 End If
 

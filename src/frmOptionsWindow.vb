@@ -11,7 +11,8 @@ Public Class frmOptionsWindow
         InitializeComponent()
 
         'Add any initialization after the InitializeComponent() call
-
+        ' The panels are added unscaled on Load, so the form keeps its designed layout with them.
+        Me.AutoScale = False
     End Sub
 
     Public pnlGenOpts As New pnlGenOpts

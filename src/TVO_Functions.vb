@@ -221,8 +221,8 @@ Module TVO_Functions
 #Region "Toolbar and Menu Handling"
     Public Sub myMenuAndToolbarHandler(ByVal inText As String)
         'End any current editing to make sure the new node text gets saved before moving to new file.
-
-        If Not myMainForm.treeMainTree.SelectedNode Is Nothing Then myMainForm.treeMainTree.SelectedNode.EndEdit(True)
+        ' Only a node being edited is ended: Mono's EndEdit throws when the tree has never edited one.
+        If Not myMainForm.treeMainTree.SelectedNode Is Nothing AndAlso myMainForm.treeMainTree.SelectedNode.IsEditing Then myMainForm.treeMainTree.SelectedNode.EndEdit(True)
 
         Select Case inText
             Case "NewFile"

@@ -25,7 +25,12 @@ Module GlobalFunctions
     Public Sub myLaunchFile(ByVal LaunchFileName As String)
         Dim mylaunch As New System.IO.FileInfo(LaunchFileName)
         If mylaunch.Exists Then
-            Process.Start(LaunchFileName)
+            ' Mono's shell start runs only programs, so on Unix the desktop's opener takes the file.
+            If Environment.OSVersion.Platform = PlatformID.Unix Then
+                Process.Start("xdg-open", """" & LaunchFileName & """")
+            Else
+                Process.Start(LaunchFileName)
+            End If
         Else
             MsgBox(LaunchFileName & " Does not exist")
         End If

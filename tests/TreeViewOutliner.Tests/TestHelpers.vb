@@ -120,6 +120,18 @@ Module TestHelpers
         Raise(myMainForm, "OnKeyDown", New KeyEventArgs(key))
     End Sub
 
+    ''' <summary>
+    ''' Lets the window system answer, for up to ten seconds, until the condition holds.
+    ''' </summary>
+    Public Function WaitFor(ByVal condition As Func(Of Boolean)) As Boolean
+        For i As Integer = 1 To 100
+            Application.DoEvents()
+            If condition() Then Return True
+            Thread.Sleep(100)
+        Next
+        Return False
+    End Function
+
     Public Function GetField(ByVal target As Object, ByVal name As String) As Object
         Return target.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(target)
     End Function

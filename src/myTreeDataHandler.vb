@@ -46,11 +46,19 @@ Partial Public Class myTreeDataHandler
             Expanded = node.IsExpanded
             Tag = node.Tag
             NodeFontBold = Not node.NodeFont Is Nothing AndAlso node.NodeFont.Bold
-            ReDim Nodes(node.Nodes.Count - 1)
-            For i As Integer = 0 To node.Nodes.Count - 1
-                Nodes(i) = New TreeNodeData(node.Nodes(i))
-            Next
+            Nodes = FromNodes(node.Nodes)
         End Sub
+
+        ''' <summary>
+        ''' One TreeNodeData for each node of the collection, in order.
+        ''' </summary>
+        Shared Function FromNodes(ByVal nodes As TreeNodeCollection) As TreeNodeData()
+            Dim myData(nodes.Count - 1) As TreeNodeData
+            For i As Integer = 0 To nodes.Count - 1
+                myData(i) = New TreeNodeData(nodes(i))
+            Next
+            Return myData
+        End Function
 
         Function ToTreeNode() As TreeNode
             Dim node As TreeNode
@@ -98,10 +106,7 @@ Partial Public Class myTreeDataHandler
         Dim Nodes() As TreeNodeData
 
         Sub New(ByVal treeview As TreeView)
-            ReDim Nodes(treeview.Nodes.Count - 1)
-            For i As Integer = 0 To treeview.Nodes.Count - 1
-                Nodes(i) = New TreeNodeData(treeview.Nodes(i))
-            Next
+            Nodes = TreeNodeData.FromNodes(treeview.Nodes)
         End Sub
 
         Sub PopulateTree(ByVal treeview As TreeView)

@@ -155,9 +155,12 @@ Public Class WindowTests
         RunUi(Sub()
                   StartForm()
                   Dim myHelp As String = Path.Combine(Application.StartupPath, "treeviewoutliner.chm")
+                  ' only the viewer that this click starts is ended
+                  Dim myOthers As Integer() = Process.GetProcessesByName("xchm").Select(Function(p) p.Id).ToArray()
+                  Dim myStarted As Func(Of Process()) = Function() Process.GetProcessesByName("xchm").Where(Function(p) Not myOthers.Contains(p.Id)).ToArray()
                   myMainForm.mnuHelp.PerformClick()
-                  Assert.True(WaitFor(Function() Process.GetProcessesByName("xchm").Length > 0))
-                  Array.ForEach(Process.GetProcessesByName("xchm"), Sub(p) p.Kill())
+                  Assert.True(WaitFor(Function() myStarted().Length > 0))
+                  Array.ForEach(myStarted(), Sub(p) p.Kill())
                   File.Move(myHelp, myHelp & ".away")
                   Try
                       Answer(Press("OK"))

@@ -407,7 +407,9 @@ Partial Public Class Form1
 		' Size is stored only when the window is not minimized, so minimized dimensions are
 		' never saved.
 		If Me.WindowState = FormWindowState.Minimized Then
-			myMinimizeHandler("Minimize")
+			' Under Mono, Hide raises SizeChanged again once the window is in the tray, and that
+			' must not delete and save a second time.
+			If Me.Visible Then myMinimizeHandler("Minimize")
 		Else
 			' if it's not minimized, then you may have just restored or resized it so update the options data
 			StartHere.OPTIONS_DATA.windowWidth = Me.Width

@@ -89,15 +89,16 @@ Public Class WindowTests
                   Dim myFile As String = WriteOutline("minimize.tvo", "A", "B")
                   StartForm(myFile)
                   OPTIONS_DATA.DeleteCheckedWhenMin = True
-                  OPTIONS_DATA.ConfirmDeleteCheckedNodes = False
                   OPTIONS_DATA.SaveWhenMin = True
                   OPTIONS_DATA.MinimizeToSysTray = True
                   FindNode("B").Checked = True
-                  ' the save question comes once for each root node before the checked ones go
-                  Answer(Press("No"), Press("No"))
+                  ' the save question comes once for each root node, then the confirmation; the
+                  ' last answer is there only for a confirmation asked again
+                  Answer(Press("No"), Press("No"), Press("Yes"), Press("No"))
                   PressKey(Keys.Escape)
                   Assert.True(WaitFor(Function() Not myMainForm.Visible))
                   Assert.True(myMainForm.NotifyIcon.Visible)
+                  Assert.Equal(3, AnsweredCaptions.Count)
                   Dim myTree As New TreeView
                   myTreeDataHandler.myLoadTreeData(myTree, myFile)
                   Assert.Equal("A", Shape(myTree.Nodes))

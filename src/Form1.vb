@@ -320,27 +320,26 @@ Partial Public Class Form1
 			' Drag positions arrive in screen coordinates, hence the conversion above. Nothing
 			' here means the cursor is over empty space.
 			targetNode = folderView.GetNodeAt(targetPoint)
-			If folderView.SelectedNode IsNot targetNode Then
-				' The selection under the cursor is the drop target that DragDrop reads.
-				folderView.SelectedNode = targetNode
+			' The selection shows the node under the cursor. Over empty space it stays, since
+			' Mono's TreeView reads its highlighted node on the mouse moves of the drag.
+			If targetNode IsNot Nothing Then folderView.SelectedNode = targetNode
 
-				' Check that the selected node is not the dropNode and
-				' also that it is not a child of the dropNode and
-				' therefore an invalid target
-				Dim dropNode As TreeNode = CType(e.Data.GetData("System.Windows.Forms.TreeNode"), TreeNode)
-				' Walks from the target up through its ancestors. Meeting the dragged node
-				' means the target is that node or one of its descendants, and moving a node
-				' into its own subtree is refused. Reaching Nothing means the walk passed the
-				' root, so the move is allowed.
-				Do Until targetNode Is Nothing
-					If targetNode Is dropNode Then
-						e.Effect = DragDropEffects.None
-						Exit Sub
-					End If
-					targetNode = targetNode.Parent
-				Loop
-				e.Effect = DragDropEffects.Move
-			End If
+			' Check that the selected node is not the dropNode and
+			' also that it is not a child of the dropNode and
+			' therefore an invalid target
+			Dim dropNode As TreeNode = CType(e.Data.GetData("System.Windows.Forms.TreeNode"), TreeNode)
+			' Walks from the target up through its ancestors. Meeting the dragged node
+			' means the target is that node or one of its descendants, and moving a node
+			' into its own subtree is refused. Reaching Nothing means the walk passed the
+			' root, so the move is allowed.
+			Do Until targetNode Is Nothing
+				If targetNode Is dropNode Then
+					e.Effect = DragDropEffects.None
+					Exit Sub
+				End If
+				targetNode = targetNode.Parent
+			Loop
+			e.Effect = DragDropEffects.Move
 		End If
 	End Sub
 
@@ -354,8 +353,8 @@ Partial Public Class Form1
 			' The TreeNode to be dragged
 			Dim dropNode As TreeNode = CType(e.Data.GetData("System.Windows.Forms.TreeNode"), TreeNode)
 
-			' The target node should be selected from the DragOver event
-			Dim targetNode As TreeNode = folderView.SelectedNode
+			' The target node is the one under the drop point, Nothing over empty space
+			Dim targetNode As TreeNode = folderView.GetNodeAt(folderView.PointToClient(New Point(e.X, e.Y)))
 
 			' Remove the drop node from its current location
 			If Not (dropNode Is targetNode) Then

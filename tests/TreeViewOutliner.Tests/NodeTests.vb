@@ -156,6 +156,15 @@ Public Class NodeTests
                   myDrag("A", Nothing, "OnDragOver")
                   myDrag("A", Nothing, "OnDragDrop")
                   Assert.Equal("B(A1),A", Shape(myTree.Nodes))
+
+                  ' a user's drag with the mouse of a node that is not selected, onto empty space
+                  Dim myFrom As Point = myTree.PointToScreen(FindNode("A1").Bounds.Location + New Size(4, 4))
+                  Dim myTo As Point = myTree.PointToScreen(New Point(FindNode("A1").Bounds.X + 4, myTree.ClientSize.Height - 5))
+                  Dim myMouse As Process = Process.Start("xdotool", String.Format("mousemove {0} {1} mousedown 1 sleep 0.3 mousemove {0} {2} sleep 0.3 mousemove {0} {3} sleep 0.3 mousemove {0} {4} sleep 0.3 mouseup 1", myFrom.X, myFrom.Y, myFrom.Y + 10, (myFrom.Y + myTo.Y) \ 2, myTo.Y))
+                  Assert.True(WaitFor(Function() myMouse.HasExited))
+                  Assert.True(WaitFor(Function() Shape(myTree.Nodes) = "B,A,A1"))
+                  Assert.Same(FindNode("A1"), myTree.SelectedNode)
+                  Assert.True(myMainForm.Visible)
               End Sub)
     End Sub
 

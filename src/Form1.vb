@@ -474,7 +474,9 @@ Partial Public Class Form1
 	End Sub
 
 	Private Sub notifyIcon1_DoubleClick(ByVal Sender As System.Object, ByVal e As System.EventArgs) Handles NotifyIcon.DoubleClick
-		If Me.WindowState = FormWindowState.Minimized Then
+		' Under Mono a message box during the minimize returns the form to Normal, so a window in
+		' the tray is also known by being hidden.
+		If Me.WindowState = FormWindowState.Minimized Or Not Me.Visible Then
 			myMinimizeHandler("Restore")
 		End If
 		' Called even when the window is not minimized, so a visible window in the background

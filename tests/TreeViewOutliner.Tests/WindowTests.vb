@@ -93,8 +93,13 @@ Public Class WindowTests
                   OPTIONS_DATA.MinimizeToSysTray = True
                   FindNode("B").Checked = True
                   ' the save question comes once for each root node, then the confirmation; the
-                  ' last answer is there only for a confirmation asked again
-                  Answer(Press("No"), Press("No"), Press("Yes"), Press("No"))
+                  ' last answer is there only for a confirmation asked again. A closing question
+                  ' activates its owner, which the window manager then restores.
+                  Answer(Sub(f)
+                             myMainForm.Activate()
+                             WaitFor(Function() myMainForm.WindowState = FormWindowState.Normal)
+                             ClickButton(f, "No")
+                         End Sub, Press("No"), Press("Yes"), Press("No"))
                   PressKey(Keys.Escape)
                   Assert.True(WaitFor(Function() Not myMainForm.Visible))
                   Assert.True(myMainForm.NotifyIcon.Visible)
@@ -102,7 +107,9 @@ Public Class WindowTests
                   Dim myTree As New TreeView
                   myTreeDataHandler.myLoadTreeData(myTree, myFile)
                   Assert.Equal("A", Shape(myTree.Nodes))
-                  myMainForm.mnuNotifyRestore.PerformClick()
+                  ' the window went to the tray in the normal state, and the tray icon's double
+                  ' click brings it back
+                  Raise(myMainForm.NotifyIcon, "OnDoubleClick", EventArgs.Empty)
                   Assert.True(myMainForm.Visible And Not myMainForm.NotifyIcon.Visible)
                   Assert.Equal(FormWindowState.Normal, myMainForm.WindowState)
               End Sub)

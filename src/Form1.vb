@@ -406,9 +406,9 @@ Partial Public Class Form1
 		' Size is stored only when the window is not minimized, so minimized dimensions are
 		' never saved.
 		If Me.WindowState = FormWindowState.Minimized Then
-			' Under Mono, Hide raises SizeChanged again once the window is in the tray, and that
-			' must not delete and save a second time.
-			If Me.Visible Then myMinimizeHandler("Minimize")
+			' Under Mono, Hide raises SizeChanged again once the window is in the tray, and so does
+			' Show on the way back from it; neither must delete and save again.
+			If Me.Visible And Not NotifyIcon.Visible Then myMinimizeHandler("Minimize")
 		Else
 			' if it's not minimized, then you may have just restored or resized it so update the options data
 			StartHere.OPTIONS_DATA.windowWidth = Me.Width

@@ -93,13 +93,13 @@ Public Class WindowTests
                   OPTIONS_DATA.MinimizeToSysTray = True
                   FindNode("B").Checked = True
                   ' the save question comes once for each root node, then the confirmation; the
-                  ' last answer is there only for a confirmation asked again. A closing question
-                  ' activates its owner, which the window manager then restores.
+                  ' other answers are for the second minimize and for a question asked again. A
+                  ' closing question activates its owner, which the window manager then restores.
                   Answer(Sub(f)
                              myMainForm.Activate()
                              WaitFor(Function() myMainForm.WindowState = FormWindowState.Normal)
                              ClickButton(f, "No")
-                         End Sub, Press("No"), Press("Yes"), Press("No"))
+                         End Sub, Press("No"), Press("Yes"), Press("No"), Press("No"))
                   PressKey(Keys.Escape)
                   Assert.True(WaitFor(Function() Not myMainForm.Visible))
                   Assert.True(myMainForm.NotifyIcon.Visible)
@@ -112,6 +112,13 @@ Public Class WindowTests
                   Raise(myMainForm.NotifyIcon, "OnDoubleClick", EventArgs.Empty)
                   Assert.True(myMainForm.Visible And Not myMainForm.NotifyIcon.Visible)
                   Assert.Equal(FormWindowState.Normal, myMainForm.WindowState)
+                  ' with nothing to save only the confirmation comes, and the tray's Restore brings
+                  ' the window back without minimizing it again
+                  PressKey(Keys.Escape)
+                  Assert.True(WaitFor(Function() Not myMainForm.Visible))
+                  myMainForm.mnuNotifyRestore.PerformClick()
+                  Assert.True(myMainForm.Visible And Not myMainForm.NotifyIcon.Visible)
+                  Assert.Equal(4, AnsweredCaptions.Count)
               End Sub)
     End Sub
 

@@ -375,8 +375,8 @@ Module TVO_Functions
         Dim intSelCount As Integer = 0
         For Each TopNode In inTreeView.Nodes
             myIterateChildNodes(TopNode, inCommand)
-            myPromptForSaveIfNeeded()
         Next
+        myPromptForSaveIfNeeded()
 
     End Function
 

@@ -82,10 +82,11 @@ Public Class NodeTests
                   FindNode("A1").Checked = False
                   Assert.Equal(SystemColors.WindowText, FindNode("A1").ForeColor)
                   FindNode("C").Checked = True
-                  ' one save question for each root node, then the confirmation
-                  Answer(Press("No"), Press("No"), Press("No"), Press("Yes"))
+                  ' one save question for the whole tree, then the confirmation; the last answer is
+                  ' for a question asked again
+                  Answer(Press("No"), Press("Yes"), Press("No"))
                   ClickToolbar(myMainForm.DeleteChecked)
-                  Assert.Equal(4, AnsweredCaptions.Count)
+                  Assert.Equal(2, AnsweredCaptions.Count)
                   Assert.Equal("A(A1)", Shape(myMainForm.treeMainTree.Nodes))
               End Sub)
     End Sub

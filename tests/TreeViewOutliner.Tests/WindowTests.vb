@@ -92,18 +92,18 @@ Public Class WindowTests
                   OPTIONS_DATA.SaveWhenMin = True
                   OPTIONS_DATA.MinimizeToSysTray = True
                   FindNode("B").Checked = True
-                  ' the save question comes once for each root node, then the confirmation; the
-                  ' other answers are for the second minimize and for a question asked again. A
-                  ' closing question activates its owner, which the window manager then restores.
+                  ' the save question comes once, then the confirmation; the other answers are
+                  ' for the second minimize and for a question asked again. A closing question
+                  ' activates its owner, which the window manager then restores.
                   Answer(Sub(f)
                              myMainForm.Activate()
                              WaitFor(Function() myMainForm.WindowState = FormWindowState.Normal)
                              ClickButton(f, "No")
-                         End Sub, Press("No"), Press("Yes"), Press("No"), Press("No"))
+                         End Sub, Press("Yes"), Press("No"), Press("No"))
                   PressKey(Keys.Escape)
                   Assert.True(WaitFor(Function() Not myMainForm.Visible))
                   Assert.True(myMainForm.NotifyIcon.Visible)
-                  Assert.Equal(3, AnsweredCaptions.Count)
+                  Assert.Equal(2, AnsweredCaptions.Count)
                   Dim myTree As New TreeView
                   myTreeDataHandler.myLoadTreeData(myTree, myFile)
                   Assert.Equal("A", Shape(myTree.Nodes))
@@ -118,7 +118,7 @@ Public Class WindowTests
                   Assert.True(WaitFor(Function() Not myMainForm.Visible))
                   myMainForm.mnuNotifyRestore.PerformClick()
                   Assert.True(myMainForm.Visible And Not myMainForm.NotifyIcon.Visible)
-                  Assert.Equal(4, AnsweredCaptions.Count)
+                  Assert.Equal(3, AnsweredCaptions.Count)
               End Sub)
     End Sub
 

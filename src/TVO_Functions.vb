@@ -226,13 +226,16 @@ Module TVO_Functions
 
         Select Case inText
             Case "NewFile"
-                If OPTIONS_DATA.CurrentFile <> "" Then
+                ' An untitled file is asked about only when it holds nodes, so a flag kept from the
+                ' last run asks nothing at start.
+                If OPTIONS_DATA.CurrentFile <> "" Or myMainForm.treeMainTree.Nodes.Count > 0 Then
                     myPromptForSaveIfNeeded()
                 End If
 
                 myMainForm.treeMainTree.Nodes.Clear()
                 myUpdateWindowTitle(myMainForm, "Untitled.tvo")
                 OPTIONS_DATA.CurrentFile = ""
+                OPTIONS_DATA.CurrentFileNeedsSave = False
 
             Case "OpenFile"
                 myFileDialogHandler.myOpenFileDialog()

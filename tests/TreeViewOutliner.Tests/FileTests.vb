@@ -14,6 +14,13 @@ Public Class FileTests
                   Assert.Equal(0, myMainForm.treeMainTree.Nodes.Count)
                   Assert.Equal("Untitled.tvo - Tree View Outliner", myMainForm.Text)
                   Assert.Equal("", OPTIONS_DATA.CurrentFile)
+                  ' an untitled file is marked when it changes, and asked about too
+                  ClickToolbar(myMainForm.AddParent) : TypeNodeName("B")
+                  Assert.Equal("Untitled.tvo* - Tree View Outliner", myMainForm.Text)
+                  Answer(Press("No"))
+                  ClickToolbar(myMainForm.NewFile)
+                  Assert.Equal(2, AnsweredCaptions.Count)
+                  Assert.Equal(0, myMainForm.treeMainTree.Nodes.Count)
               End Sub)
     End Sub
 

@@ -9,6 +9,7 @@ Public Class myFileDialogHandler
         OpenFileDialog1.ShowDialog()
 
         If OpenFileDialog1.FileName <> "" Then
+            myPromptForSaveIfNeeded()
             ' The tree is cleared before loading, so the file's nodes replace the current ones.
             myMainForm.treeMainTree.Nodes.Clear()
             myTreeDataHandler.myLoadTreeData(myMainForm.treeMainTree, OpenFileDialog1.FileName)

@@ -32,8 +32,11 @@ Public Class FileTests
                   Answer(Press("Cancel"))
                   myMainForm.mnuOpenFile.PerformClick()
                   Assert.Equal("Before", Shape(myMainForm.treeMainTree.Nodes))
-                  Answer(TypeAndPress(myFile, "Open"))
+                  ' unsaved changes are asked about before the file replaces them
+                  FindNode("Before").Checked = True
+                  Answer(TypeAndPress(myFile, "Open"), Press("No"))
                   myMainForm.mnuOpenFile.PerformClick()
+                  Assert.Equal(3, AnsweredCaptions.Count)
                   Assert.Equal("X(X1),Y", Shape(myMainForm.treeMainTree.Nodes))
                   Assert.Equal("opened.tvo - Tree View Outliner", myMainForm.Text)
                   Assert.Equal(myFile, OPTIONS_DATA.CurrentFile)

@@ -270,7 +270,6 @@ Module TVO_Functions
                 myOpenFileHasChanged()
                 If Not myMainForm.treeMainTree.SelectedNode Is Nothing Then myNodeBoldToggle(myMainForm.treeMainTree.SelectedNode)
             Case "DeleteChecked"
-                myOpenFileHasChanged()
                 myDeleteAllCheckedNodes()
         End Select
     End Sub
@@ -358,6 +357,7 @@ Module TVO_Functions
         ' on their own.
         If n.Checked = True Then
             n.Remove()
+            myOpenFileHasChanged()
             Return True
         Else
 

@@ -83,10 +83,10 @@ Partial Public Class Form1
 			StartHere.OPTIONS_DATA.CurrentFile = StartHere.CLICKED_TO_OPEN_FILE
 		End If
 
-		' An empty or blank path and a path to a missing file both fall back to a new file.
+		' An empty or blank path, a path to a missing file and an unreadable file all fall back
+		' to a new file.
 		If Trim(StartHere.OPTIONS_DATA.CurrentFile) <> "" Then
-			If New IO.FileInfo(StartHere.OPTIONS_DATA.CurrentFile).Exists Then
-				myTreeDataHandler.myLoadTreeData(treeMainTree, StartHere.OPTIONS_DATA.CurrentFile)
+			If New IO.FileInfo(StartHere.OPTIONS_DATA.CurrentFile).Exists AndAlso myTreeDataHandler.myLoadTreeData(treeMainTree, StartHere.OPTIONS_DATA.CurrentFile) Then
 				GlobalFunctions.myUpdateWindowTitle(Me, IO.Path.GetFileName(StartHere.OPTIONS_DATA.CurrentFile))
 			Else
 				TVO_Functions.myMenuAndToolbarHandler("NewFile")

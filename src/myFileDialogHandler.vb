@@ -12,7 +12,11 @@ Public Class myFileDialogHandler
             myPromptForSaveIfNeeded()
             ' The tree is cleared before loading, so the file's nodes replace the current ones.
             myMainForm.treeMainTree.Nodes.Clear()
-            myTreeDataHandler.myLoadTreeData(myMainForm.treeMainTree, OpenFileDialog1.FileName)
+            ' An unreadable file is not made the current file, so no save can write over it.
+            If Not myTreeDataHandler.myLoadTreeData(myMainForm.treeMainTree, OpenFileDialog1.FileName) Then
+                myMenuAndToolbarHandler("NewFile")
+                Exit Sub
+            End If
             OPTIONS_DATA.CurrentFile = OpenFileDialog1.FileName
             myUpdateWindowTitle(myMainForm, System.IO.Path.GetFileName(OpenFileDialog1.FileName))
         End If

@@ -196,9 +196,11 @@ Partial Public Class myTreeDataHandler
         End If
 
 
-        ' The flag is cleared and True is returned even when the file was missing or unreadable.
+        ' The flag is cleared either way, since the callers start a new file when this one was
+        ' missing or unreadable.
+        If resetSettings Then MsgBox("The file " & path & " could not be read.", MsgBoxStyle.Exclamation)
         StartHere.OPTIONS_DATA.CurrentFileNeedsSave = False
-        Return True
+        Return Not resetSettings
     End Function
 
 End Class

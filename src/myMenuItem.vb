@@ -125,6 +125,10 @@ Public Class myMenuItem
         'dispose of the used resources
         brs.Dispose()
         brs = Nothing
+        br.Dispose()
+        br = Nothing
+        sf.Dispose()
+        sf = Nothing
     End Sub
 
 #End Region

@@ -33,8 +33,6 @@ Module TVO_Functions
     Public Sub myLoadIcons()
         Dim IconName As String
         Dim Icon As Image
-        Dim Bytes As Byte()
-        Dim MyStream As IO.MemoryStream
         Dim FileCounter As Integer
         Dim SomeList As String()
 
@@ -99,7 +97,7 @@ Module TVO_Functions
 
 #Region "Right Clicking on Tree View Setups"
     Public Sub myFillMnuTreeRightClick()
-        Dim myMenuItem As New myMenuItem("", Nothing, Shortcut.None, Nothing)
+        Dim myMenuItem As myMenuItem
         Dim SplitterMenu As MenuItem
         Dim MenuText As String
         Dim Index As Integer = 0
@@ -314,9 +312,8 @@ Module TVO_Functions
     Public Function myDeleteAllCheckedNodes() As Boolean
         Dim blnRunOnce As Boolean = True
         Dim myResult As Microsoft.VisualBasic.MsgBoxResult
-        Dim mySelectedTopNodes() As TreeNode
 
-        mySelectedTopNodes = myIterateTopNodes(myMainForm.treeMainTree, "DeleteCheckedNodes")
+        myIterateTopNodes(myMainForm.treeMainTree, "DeleteCheckedNodes")
         myResult = MsgBoxResult.No
 
         If OPTIONS_DATA.ConfirmDeleteCheckedNodes = True Then
@@ -351,7 +348,6 @@ Module TVO_Functions
 
     Public Function myIterateChildNodesToDeleteChecked(ByVal n As TreeNode) As Boolean
         Dim ChildNode As TreeNode
-        Dim intCheckedCount As Integer = -1
 
         ' A checked node goes with all its children, so checked nodes beneath it are never visited
         ' on their own.
@@ -373,9 +369,7 @@ Module TVO_Functions
     Public Function myIterateTopNodes(ByVal inTreeView As TreeView, ByVal inCommand As String) As TreeNode()
 
         Dim TopNode As TreeNode
-        Dim SelectedNodes As TreeNode()
 
-        Dim intSelCount As Integer = 0
         For Each TopNode In inTreeView.Nodes
             myIterateChildNodes(TopNode, inCommand)
         Next
@@ -388,7 +382,6 @@ Module TVO_Functions
         Dim oneSubNode As TreeNode
 
         Dim intImageIndex As Integer = -1
-        Dim intMatch As Integer
         Dim tmpIndex As Integer
 
         Select Case inCommand
@@ -651,9 +644,7 @@ Module TVO_Functions
 
 
     Public Sub myIterateTopNodesPRINT(ByVal inTreeView As TreeView)
-        Dim intSelCount As Integer = 0
         Dim TopNode As TreeNode
-        Dim NodeFont As New Font("Microsoft Sans Serif", 8.25)
         PrintArray.Clear()
         For Each TopNode In inTreeView.Nodes
             'Whatever you are going to print must be FULLY appended to here.
@@ -713,7 +704,7 @@ Module TVO_Functions
 
         ''Now code to print our pretties.  
         If n.IsExpanded Then
-            Dim ChildNode As New TreeNode
+            Dim ChildNode As TreeNode
             For Each ChildNode In n.Nodes
                 myIterateChildNodesPRINT(ChildNode)
             Next

@@ -57,7 +57,7 @@ Module TVO_Functions
         Next
 
         ' With no usable images, the embedded default is written into the folder if it is absent
-        ' and becomes image 0. Its tracker name is what the "@default.png" text compare in
+        ' and becomes image 0. Its tracker name is what the ICON_DEFAULT_NAME text compare in
         ' NodeImageSetup expects.
         If myMainForm.IconList.Images.Count = 0 Then
             'Lets test the code below for having a default error if no images are in the folders.
@@ -69,7 +69,7 @@ Module TVO_Functions
             End If
             myMainForm.IconList.Images.Add(GetEmbeddedBitmap("TreeViewOutliner.DefaultNodeImage.png"))
             ReDim Preserve IMAGE_NAME_TRACKER(0)
-            IMAGE_NAME_TRACKER(0) = "@Default.png"
+            IMAGE_NAME_TRACKER(0) = ICON_DEFAULT_NAME
         End If
     End Sub
 
@@ -388,7 +388,7 @@ Module TVO_Functions
             Case "NodeImageSetup"
                 ' Maps the stored file name back to its current slot in IconList, since slots
                 ' follow folder order. If no file matches, the index stays -1.
-                If n.ImageIndex <> -1 And StrComp(n.Tag, "@default.png", CompareMethod.Text) <> 0 Then
+                If n.ImageIndex <> -1 And StrComp(n.Tag, ICON_DEFAULT_NAME, CompareMethod.Text) <> 0 Then
                     For tmpIndex = 0 To IMAGE_NAME_TRACKER.Length - 1
                         'Checks to find a match in the images that exist in the listbox already.
                         If StrComp(IMAGE_NAME_TRACKER(tmpIndex), n.Tag, CompareMethod.Text) = 0 Then

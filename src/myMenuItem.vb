@@ -143,7 +143,7 @@ Public Class myMenuItem
         If MyBase.ShowShortcut And (MyBase.Shortcut <> Shortcut.None) Then
             Dim k As Keys = MyBase.Shortcut
             ' The tab character pushes the shortcut name to the tab stop set in the StringFormat.
-            s1 &= Convert.ToChar(9) & TypeDescriptor.GetConverter(GetType(Keys)).ConvertToString(k)
+            s1 &= ControlChars.Tab & TypeDescriptor.GetConverter(GetType(Keys)).ConvertToString(k)
 
         End If
 

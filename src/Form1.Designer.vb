@@ -40,7 +40,7 @@ Partial Class Form1
 		Me.MenuItem9 = New System.Windows.Forms.MenuItem()
 		Me.mnuExit = New System.Windows.Forms.MenuItem()
 		Me.MenuItem2 = New System.Windows.Forms.MenuItem()
-		Me.MenuItem6 = New System.Windows.Forms.MenuItem()
+		Me.mnuOptions = New System.Windows.Forms.MenuItem()
 		Me.MenuItem3 = New System.Windows.Forms.MenuItem()
 		Me.mnuAbout = New System.Windows.Forms.MenuItem()
 		Me.mnuEnterRegCode = New System.Windows.Forms.MenuItem()
@@ -151,13 +151,13 @@ Partial Class Form1
 		'MenuItem2
 		'
 		Me.MenuItem2.Index = 1
-		Me.MenuItem2.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem6})
+		Me.MenuItem2.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuOptions})
 		Me.MenuItem2.Text = "View"
 		'
-		'MenuItem6
+		'mnuOptions
 		'
-		Me.MenuItem6.Index = 0
-		Me.MenuItem6.Text = "Options..."
+		Me.mnuOptions.Index = 0
+		Me.mnuOptions.Text = "Options..."
 		'
 		'MenuItem3
 		'
@@ -481,7 +481,7 @@ Partial Class Form1
 	Friend WithEvents ToggleBold As System.Windows.Forms.ToolBarButton
 	Friend WithEvents VisualStyleProvider1 As Skybound.VisualStyles.VisualStyleProvider
 	Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
-	Friend WithEvents MenuItem6 As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuOptions As System.Windows.Forms.MenuItem
 	Friend WithEvents NotifyIcon As System.Windows.Forms.NotifyIcon
 	Friend WithEvents mnuNotifyMenu As System.Windows.Forms.ContextMenu
 	Friend WithEvents MenuItem11 As System.Windows.Forms.MenuItem

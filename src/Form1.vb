@@ -380,7 +380,7 @@ Partial Public Class Form1
 
 #End Region
 
-	Public Sub mnuOptions_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem6.Click
+	Public Sub mnuOptions_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOptions.Click
 		Dim myForm As New frmOptionsWindow
 		' A form shown with ShowDialog is not disposed when it closes, hence the Dispose call.
 		myForm.ShowDialog(Me)
@@ -473,7 +473,7 @@ Partial Public Class Form1
 		End If
 	End Sub
 
-	Private Sub notifyIcon1_DoubleClick(ByVal Sender As System.Object, ByVal e As System.EventArgs) Handles NotifyIcon.DoubleClick
+	Private Sub NotifyIcon_DoubleClick(ByVal Sender As System.Object, ByVal e As System.EventArgs) Handles NotifyIcon.DoubleClick
 		' Under Mono a message box during the minimize returns the form to Normal, so a window in
 		' the tray is also known by being hidden.
 		If Me.WindowState = FormWindowState.Minimized Or Not Me.Visible Then

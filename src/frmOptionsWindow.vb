@@ -19,7 +19,7 @@ Public Class frmOptionsWindow
     Public pnlBehavior As New pnlBehavior
     Public pnlAbout As New pnlAbouts
 
-    Private Sub TreeView1_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles treeCategoryList.AfterSelect
+    Private Sub treeCategoryList_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles treeCategoryList.AfterSelect
         Dim currentNode = e.Node.Text
         ' Matching is on the node text, so a renamed node in the designer must be renamed here
         ' too, or selecting it shows no panel.

@@ -63,13 +63,13 @@ Public Class WindowTests
                              myChange(f)
                              ClickButton(f, "Cancel")
                          End Sub)
-                  myMainForm.MenuItem6.PerformClick()
+                  myMainForm.mnuOptions.PerformClick()
                   Assert.True(OPTIONS_DATA.ConfirmNodeDelete And Not OPTIONS_DATA.MinimizeToSysTray And Not OPTIONS_DATA.SaveWhenExit)
                   Answer(Sub(f)
                              myChange(f)
                              ClickButton(f, "OK")
                          End Sub)
-                  myMainForm.MenuItem6.PerformClick()
+                  myMainForm.mnuOptions.PerformClick()
                   Assert.True(Not OPTIONS_DATA.ConfirmNodeDelete And OPTIONS_DATA.MinimizeToSysTray And OPTIONS_DATA.SaveWhenExit)
                   ' the panel opens with the applied choice, which can be switched back
                   Answer(Sub(f)
@@ -78,7 +78,7 @@ Public Class WindowTests
                              myOptions.pnlBehavior.radioMinToTaskbar.Checked = True
                              ClickButton(f, "OK")
                          End Sub)
-                  myMainForm.MenuItem6.PerformClick()
+                  myMainForm.mnuOptions.PerformClick()
                   Assert.False(OPTIONS_DATA.MinimizeToSysTray)
               End Sub)
     End Sub

@@ -316,7 +316,7 @@ Partial Public Class Form1
 			Dim targetNode As TreeNode
 
 			' Select the node currently under the cursor
-			targetPoint = CType(sender, TreeView).PointToClient(New Point(e.X, e.Y))
+			targetPoint = folderView.PointToClient(New Point(e.X, e.Y))
 			' Drag positions arrive in screen coordinates, hence the conversion above. Nothing
 			' here means the cursor is over empty space.
 			targetNode = folderView.GetNodeAt(targetPoint)

@@ -20,10 +20,9 @@ Public Class frmOptionsWindow
     Public pnlAbout As New pnlAbouts
 
     Private Sub treeCategoryList_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles treeCategoryList.AfterSelect
-        Dim currentNode = e.Node.Text
         ' Matching is on the node text, so a renamed node in the designer must be renamed here
         ' too, or selecting it shows no panel.
-        Select Case currentNode
+        Select Case e.Node.Text
             Case "General Options"
                 myOptionPanelsVisToggle(pnlGenOpts)
             Case "Behavior"

@@ -10,8 +10,7 @@ Public Class myMenuItem
 #Region "Member Variables"
 
     ''' <summary>
-    ''' Only the default font of a throwaway TreeView is read. Node fonts take their family and size
-    ''' from it.
+    ''' The font the item's text is measured and drawn with.
     ''' </summary>
     Private font As Font
     Private icon As Icon

@@ -62,6 +62,8 @@ Partial Public Class myTreeDataHandler
 
         Function ToTreeNode() As TreeNode
             Dim node As TreeNode
+            ' Only the default font of a throwaway TreeView is read. Node fonts take their family and
+            ' size from it.
             Dim tempTreeView As New TreeView
 
             node = New TreeNode(Text, ImageIndex, SelectedImageIndex)
@@ -166,7 +168,7 @@ Partial Public Class myTreeDataHandler
         Dim mySerializer As New XmlSerializer(GetType(myTreeDataHandler.TreeViewData))
         Dim fs As FileStream = Nothing
         Dim reader As XmlTextReader
-        Dim resetSettings As Boolean = False
+        Dim myLoadFailed As Boolean = False
         Dim myData As myTreeDataHandler.TreeViewData
 
         'open it as a stream from disk
@@ -182,10 +184,10 @@ Partial Public Class myTreeDataHandler
                 ' population can leave some nodes added.
                 myData.PopulateTree(treeView)
             Catch ex As Exception
-                resetSettings = True
+                myLoadFailed = True
             End Try
         Else
-            resetSettings = True
+            myLoadFailed = True
         End If
 
         'clean up
@@ -198,9 +200,9 @@ Partial Public Class myTreeDataHandler
 
         ' The flag is cleared either way, since the callers start a new file when this one was
         ' missing or unreadable.
-        If resetSettings Then MsgBox("The file " & path & " could not be read.", MsgBoxStyle.Exclamation)
+        If myLoadFailed Then MsgBox("The file " & path & " could not be read.", MsgBoxStyle.Exclamation)
         StartHere.OPTIONS_DATA.CurrentFileNeedsSave = False
-        Return Not resetSettings
+        Return Not myLoadFailed
     End Function
 
 End Class

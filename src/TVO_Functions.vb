@@ -34,12 +34,12 @@ Module TVO_Functions
         Dim IconName As String
         Dim Icon As Image
         Dim FileCounter As Integer
-        Dim SomeList As String()
+        Dim IconFileList As String()
 
-        SomeList = myGetPathFileList(StartHere.ICON_FOLDER_PATH)
+        IconFileList = myGetPathFileList(StartHere.ICON_FOLDER_PATH)
 
         FileCounter = 0
-        For Each IconName In SomeList
+        For Each IconName In IconFileList
             Select Case Path.GetExtension(IconName)
                 Case ".bmp", ".gif", ".png", ".ico"
                     Try

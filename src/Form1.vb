@@ -417,14 +417,10 @@ Partial Public Class Form1
 	End Sub
 
 	Public Sub myMinimizeHandler(ByVal inString As String)
-		Dim mySuccess As Boolean = False
-
 		Select Case inString
 			Case "Minimize"
 				If StartHere.OPTIONS_DATA.DeleteCheckedWhenMin Then
-					mySuccess = TVO_Functions.myDeleteAllCheckedNodes
-				Else
-					mySuccess = True      ' set success to true on this check since the user didn't want to delete checked nodes
+					TVO_Functions.myDeleteAllCheckedNodes()
 				End If
 
 				' Saving on minimize happens only when the option is set.

@@ -117,14 +117,14 @@ Module TVO_Functions
         myMainForm.mnuTreeViewRight.MenuItems.Add(Index, myMenuItem)
         Index += 1
 
-        ToolBarImageIndex = 14
+        ToolBarImageIndex = myMainForm.RenameNode.ImageIndex
         MenuText = "Rename Selected Node"
         myMenuItem = New myMenuItem(MenuText, Nothing, Shortcut.None, Icon.FromHandle(CType(myMainForm.ToolBarIcons.Images(ToolBarImageIndex), Bitmap).GetHicon))
         AddHandler myMenuItem.Click, AddressOf myMnuTreeRightClickHandler
         myMainForm.mnuTreeViewRight.MenuItems.Add(Index, myMenuItem)
         Index += 1
 
-        ToolBarImageIndex = 15
+        ToolBarImageIndex = myMainForm.ToggleBold.ImageIndex
         MenuText = "Toggle Bold Style"
         myMenuItem = New myMenuItem(MenuText, Nothing, Shortcut.None, Icon.FromHandle(CType(myMainForm.ToolBarIcons.Images(ToolBarImageIndex), Bitmap).GetHicon))
         AddHandler myMenuItem.Click, AddressOf myMnuTreeRightClickHandler
@@ -135,7 +135,7 @@ Module TVO_Functions
         myMainForm.mnuTreeViewRight.MenuItems.Add(Index, SplitterMenu)
         Index += 1
 
-        ToolBarImageIndex = 2
+        ToolBarImageIndex = myMainForm.DeleteNode.ImageIndex
         MenuText = "Delete Selected Node"
         myMenuItem = New myMenuItem(MenuText, Nothing, Shortcut.None, Icon.FromHandle(CType(myMainForm.ToolBarIcons.Images(ToolBarImageIndex), Bitmap).GetHicon))
         AddHandler myMenuItem.Click, AddressOf myMnuTreeRightClickHandler

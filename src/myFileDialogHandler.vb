@@ -4,7 +4,7 @@ Public Class myFileDialogHandler
         Dim OpenFileDialog1 As New OpenFileDialog()
         OpenFileDialog1.Filter = PROGRAM_NAME + " Files (*.tvo)|*.tvo"
         OpenFileDialog1.Title = "Open a " + PROGRAM_NAME + " File"
-        ' The dialog result is not checked. On cancel FileName stays empty, which the test below
+        ' The dialog result is not checked. On cancel FileName stays empty, which the check below
         ' relies on.
         OpenFileDialog1.ShowDialog()
 
